@@ -80,7 +80,7 @@ Public Class MadLib
 
         Dim sAns As String = "Diary of " & HttpUtility.HtmlEncode(txtName.Text) & " for " & DateTime.Today.ToString & "<br>" 'date starts at a new line.
         sAns = sAns & "On " & HttpUtility.HtmlEncode(txtDate.Text) & " I started to program in Visual Basic.NET. "
-        ' If no mood button is chosen, SelectedItem is Nothing and reading its Text throws.
+        ' The page's markup preselects a mood, so SelectedItem is set whenever its form is posted.
         sAns = sAns & "I'm " & rlstEmotion.SelectedItem.Text & "! "
         sAns = sAns & "I think I'm going to go out and " & HttpUtility.HtmlEncode(txtVerb.Text)
         sAns = sAns & " my new " & HttpUtility.HtmlEncode(txtNumber.Text)
